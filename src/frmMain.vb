@@ -387,7 +387,7 @@ Public Class frmMain
     ''' Shows the visible row count in the title. Rebinding or refiltering adds and removes rows, so
     ''' both events update it.
     ''' </summary>
-    Private Sub lstImport_RowsAdded(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewRowsAddedEventArgs) Handles lstImport.RowsAdded
+    Private Sub lstImport_RowsAdded(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lstImport.RowsAdded, lstImport.DataBindingComplete
         Me.Text = "SiusData-Import (" & lstImport.RowCount.ToString() & ")"
     End Sub
 
