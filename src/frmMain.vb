@@ -221,14 +221,19 @@ Public Class frmMain
         Next
 
         ' Peek returns -1 at the end of the stream, which ends the loop.
-        While sr.Peek() > 0
-            ImportFila = sr.ReadLine()
-            Wert = ImportFila.Split(New Char() {CChar(Trenner)})
+        Try
+            While sr.Peek() > 0
+                ImportFila = sr.ReadLine()
+                Wert = ImportFila.Split(New Char() {CChar(Trenner)})
 
-            ' Each string field is converted to its column's type. A line with more fields than
-            ' there are columns makes Rows.Add throw.
-            dtImport.Rows.Add(Wert)
-        End While
+                ' Each string field is converted to its column's type. A line with more fields than
+                ' there are columns makes Rows.Add throw.
+                dtImport.Rows.Add(Wert)
+            End While
+        Finally
+            ' Closing the reader closes FileInput too, also when Rows.Add throws.
+            sr.Close()
+        End Try
 
         dvImport = New DataView(dtImport)
 
@@ -375,11 +380,12 @@ Public Class frmMain
 
     ''' <summary>
     ''' Any filter box change rebuilds the table and the filter from SiusTmp.csv in the startup
-    ''' folder, whatever file is named in SiusFile.
+    ''' folder, whatever file is named in SiusFile. Without that file the grid stays as it is.
     ''' </summary>
     Private Sub sa1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles sa1.CheckedChanged, lt1.CheckedChanged, Ds1.CheckedChanged, fa1.CheckedChanged, sa2.CheckedChanged, fa2.CheckedChanged, lt2.CheckedChanged, Ds2.CheckedChanged, fa3.CheckedChanged, sa3.CheckedChanged, lt3.CheckedChanged, Ds3.CheckedChanged
-        If Aktion Then
-            Call Datenimport(String.Format("{0}\{1}", Application.StartupPath, "SiusTmp.csv"))
+        Dim TmpFile As String = String.Format("{0}\{1}", Application.StartupPath, "SiusTmp.csv")
+        If Aktion AndAlso File.Exists(TmpFile) Then
+            Call Datenimport(TmpFile)
         End If
     End Sub
 

@@ -136,6 +136,11 @@ Public Class FormTests
         Click("cmdAktu")
         Assert.Equal("7 10:00:01,7 10:00:03,12 10:00:01,12 10:00:02", GridRows())
         Assert.False(Grid.Columns.Contains("ExtNr"))
+
+        ' A line that does not parse stops the import; no import leaves the file open.
+        File.AppendAllText(Shotfile, "x;1" & vbCrLf)
+        Assert.ThrowsAny(Of Exception)(Sub() Find(Of Button)("cmdAktu").PerformClick())
+        File.Open(Shotfile, FileMode.Open, FileAccess.ReadWrite, FileShare.None).Dispose()
     End Sub
 
     <Fact>
@@ -150,6 +155,9 @@ Public Class FormTests
     <Fact>
     Public Sub Filter_BoxChange_RereadsSiusTmp_AndAnEmptyGroupKeepsItsOwnCode()
         ShowForm()
+        ' Without SiusTmp.csv a box change leaves the grid as it is.
+        Find(Of CheckBox)("lt2").Checked = True
+        Assert.Equal("", GridRows())
         WriteCsv(TmpFile, Shots)
         Find(Of CheckBox)("sa1").Checked = True
         Assert.Equal("7 10:00:01,7 10:00:03,12 10:00:01,12 10:00:02", GridRows())
