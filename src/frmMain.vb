@@ -139,22 +139,22 @@ Public Class frmMain
 
     Private Sub Datenimport(ByVal ImportDatei As String)
 
-        Dim ImportFila As String
+        Dim ImportZeile As String
         ' FileShare.ReadWrite lets the log be read while another process still has it open for
         ' writing.
         Dim FileInput As FileStream = New FileStream(ImportDatei, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)
         Dim sr As StreamReader = New StreamReader(FileInput, System.Text.Encoding.Default)
         Dim Wert() As String
         Dim Trenner As String = ";"
-        Dim ImsArten As String
+        Dim SchussArten As String
         Dim FeuerArten As String
         Dim LogTypArten As String
         Dim Manual As String
 
         ' The first line is treated as a header. Only its field count is used: columns are named
         ' by position, one per field, up to 28. Fields past the 28th get no column.
-        ImportFila = sr.ReadLine()
-        Wert = ImportFila.Split(New Char() {CChar(Trenner)})
+        ImportZeile = sr.ReadLine()
+        Wert = ImportZeile.Split(New Char() {CChar(Trenner)})
 
         dtImport = New DataTable("Import")
         Dim i As Integer = 1
@@ -223,8 +223,8 @@ Public Class frmMain
         ' Peek returns -1 at the end of the stream, which ends the loop.
         Try
             While sr.Peek() > 0
-                ImportFila = sr.ReadLine()
-                Wert = ImportFila.Split(New Char() {CChar(Trenner)})
+                ImportZeile = sr.ReadLine()
+                Wert = ImportZeile.Split(New Char() {CChar(Trenner)})
 
                 ' Each string field is converted to its column's type. A line with more fields than
                 ' there are columns makes Rows.Add throw.
@@ -239,17 +239,17 @@ Public Class frmMain
 
         ' Builds an IN list from the checked boxes. For example, sa2 and sa3 checked gives
         ' "IN(1,8)".
-        ImsArten = ""
-        If sa1.Checked Then ImsArten = "0"
-        If sa2.Checked Then ImsArten = ImsArten & IIf(ImsArten.Length = 0, "1", ",1")
-        If sa3.Checked Then ImsArten = ImsArten & IIf(ImsArten.Length = 0, "8", ",8")
+        SchussArten = ""
+        If sa1.Checked Then SchussArten = "0"
+        If sa2.Checked Then SchussArten = SchussArten & IIf(SchussArten.Length = 0, "1", ",1")
+        If sa3.Checked Then SchussArten = SchussArten & IIf(SchussArten.Length = 0, "8", ",8")
 
         ' With no box checked, the list falls back to a single code that none of the boxes offers,
         ' so the view keeps only rows carrying that code.
-        If ImsArten.Length > 0 Then
-            ImsArten = "IN(" & ImsArten & ")"
+        If SchussArten.Length > 0 Then
+            SchussArten = "IN(" & SchussArten & ")"
         Else
-            ImsArten = "IN(5)"
+            SchussArten = "IN(5)"
         End If
         FeuerArten = ""
         If fa1.Checked Then FeuerArten = "0"
@@ -286,7 +286,7 @@ Public Class frmMain
 
         ' The four IN clauses are joined with AND, so a row must match one checked code in every
         ' group.
-        dvImport.RowFilter = "Schussart " & ImsArten & " and Feuerart " & FeuerArten & " and LogType  " & LogTypArten & " and Manual  " & Manual & ""
+        dvImport.RowFilter = "Schussart " & SchussArten & " and Feuerart " & FeuerArten & " and LogType  " & LogTypArten & " and Manual  " & Manual & ""
         dvImport.Sort = "StNr, Zeit ASC"
 
         With lstImport
